@@ -51,7 +51,7 @@ Public Class frmOptions
             Case "Custom color for entries"
                 Dim OldColor As Color = e.OldValue
                 Dim NewColor As Color = e.ChangedItem.Value
-                For Each item As ListViewItem In FrequentProg.ListViewRes.Items
+                For Each item As ListViewItem In My.Forms.frmMain.ProgramList.Items
                     ' Only entries still in the old custom colour are recoloured; entries in other
                     ' colours are left alone.
                     If item.ForeColor = OldColor Then
@@ -59,7 +59,7 @@ Public Class frmOptions
                     End If
                 Next
             Case "UserAssist reg key" _
-                : FrequentProg.strReg_UserAssistIds = e.ChangedItem.Value
+                : My.Forms.frmMain.strReg_UserAssistIds = e.ChangedItem.Value
         End Select
 
         Me.Cursor = Windows.Forms.Cursors.Default

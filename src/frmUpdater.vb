@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Net
 Public Class frmUpdater
     Private Shared sAutoFeedUrls As String() = New String() {"https://updates.example/"}
-    Friend _updateMenuItem As ToolStripMenuItem = My.Forms.gcMain.mnuCheckForUpdate
+    Friend _updateMenuItem As ToolStripMenuItem = My.Forms.frmMain.mnuCheckForUpdate
     Public Shared strContactEmail As String = String.Empty
     Private Shared nFileSize As UInteger = 0
     Private Shared sTitle, sDownloadUrl, sInstallCheckerUrl, sRetrieveVersion, sDownloadFileName, sUpdateInfo As String
