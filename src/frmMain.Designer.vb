@@ -20,7 +20,10 @@ Partial Class frmMain
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip
+        Me.txtFind = New System.Windows.Forms.TextBox
+        Me.mnuOptions = New System.Windows.Forms.ToolStripMenuItem
         Me.mnuCheckForUpdate = New System.Windows.Forms.ToolStripMenuItem
+        Me.mnuAbout = New System.Windows.Forms.ToolStripMenuItem
         Me.ProgramList = New System.Windows.Forms.ListView
         Me.colProgram = New System.Windows.Forms.ColumnHeader
         Me.colRunCount = New System.Windows.Forms.ColumnHeader
@@ -30,11 +33,25 @@ Partial Class frmMain
         '
         'MenuStrip1
         '
-        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuCheckForUpdate})
+        Me.MenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuOptions, Me.mnuCheckForUpdate, Me.mnuAbout})
         Me.MenuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip1.Name = "MenuStrip1"
         Me.MenuStrip1.Size = New System.Drawing.Size(584, 24)
         Me.MenuStrip1.TabIndex = 0
+        '
+        'txtFind
+        '
+        Me.txtFind.Dock = System.Windows.Forms.DockStyle.Top
+        Me.txtFind.Location = New System.Drawing.Point(0, 24)
+        Me.txtFind.Name = "txtFind"
+        Me.txtFind.Size = New System.Drawing.Size(584, 20)
+        Me.txtFind.TabIndex = 1
+        '
+        'mnuOptions
+        '
+        Me.mnuOptions.Name = "mnuOptions"
+        Me.mnuOptions.Size = New System.Drawing.Size(70, 20)
+        Me.mnuOptions.Text = "Options..."
         '
         'mnuCheckForUpdate
         '
@@ -42,17 +59,23 @@ Partial Class frmMain
         Me.mnuCheckForUpdate.Size = New System.Drawing.Size(120, 20)
         Me.mnuCheckForUpdate.Text = "Check for Update..."
         '
+        'mnuAbout
+        '
+        Me.mnuAbout.Name = "mnuAbout"
+        Me.mnuAbout.Size = New System.Drawing.Size(60, 20)
+        Me.mnuAbout.Text = "About..."
+        '
         'ProgramList
         '
         Me.ProgramList.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.colProgram, Me.colRunCount, Me.colLastRun})
         Me.ProgramList.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ProgramList.FullRowSelect = True
         Me.ProgramList.HideSelection = False
-        Me.ProgramList.Location = New System.Drawing.Point(0, 24)
+        Me.ProgramList.Location = New System.Drawing.Point(0, 44)
         Me.ProgramList.MultiSelect = False
         Me.ProgramList.Name = "ProgramList"
-        Me.ProgramList.Size = New System.Drawing.Size(584, 338)
-        Me.ProgramList.TabIndex = 1
+        Me.ProgramList.Size = New System.Drawing.Size(584, 318)
+        Me.ProgramList.TabIndex = 2
         Me.ProgramList.View = System.Windows.Forms.View.Details
         '
         'colProgram
@@ -76,6 +99,7 @@ Partial Class frmMain
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(584, 362)
         Me.Controls.Add(Me.ProgramList)
+        Me.Controls.Add(Me.txtFind)
         Me.Controls.Add(Me.MenuStrip1)
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "frmMain"
@@ -87,7 +111,10 @@ Partial Class frmMain
 
     End Sub
     Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents txtFind As System.Windows.Forms.TextBox
+    Friend WithEvents mnuOptions As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuCheckForUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAbout As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ProgramList As System.Windows.Forms.ListView
     Friend WithEvents colProgram As System.Windows.Forms.ColumnHeader
     Friend WithEvents colRunCount As System.Windows.Forms.ColumnHeader

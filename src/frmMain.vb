@@ -3,6 +3,8 @@ Imports Microsoft.Win32
 Public Class frmMain
 
     Friend strReg_UserAssistIds As String = AppState.Settings.UserAssistKey
+    Private Sorter As New ColumnSorter(0, SortOrder.Ascending)
+    Private SortedColumn As Integer = -1
 
     ''' <summary>
     ''' Lists the values of each UserAssist id's Count subkey. Windows 7 and later write 72 bytes
@@ -34,6 +36,46 @@ Public Class frmMain
                 End Using
             Next
         End Using
+    End Sub
+
+    Private Sub ProgramList_ColumnClick(ByVal sender As Object, ByVal e As ColumnClickEventArgs) Handles ProgramList.ColumnClick
+        ' A second click on the same column reverses its order.
+        Dim Order As SortOrder = SortOrder.Ascending
+        If e.Column = SortedColumn AndAlso Sorter.SortDirection = SortOrder.Ascending Then Order = SortOrder.Descending
+        SortedColumn = e.Column
+        Sorter = New ColumnSorter(e.Column, Order)
+        ProgramList.ListViewItemSorter = Sorter
+    End Sub
+
+    ''' <summary>
+    ''' Marks the entries whose name contains the text and sorts them first, or around the
+    ''' selected entry when there is one.
+    ''' </summary>
+    Private Sub txtFind_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtFind.TextChanged
+        For Each Item As ListViewItem In ProgramList.Items
+            If txtFind.Text <> "" AndAlso Item.Text.IndexOf(txtFind.Text, StringComparison.OrdinalIgnoreCase) >= 0 Then
+                Item.ForeColor = AppState.Settings.MatchingItemsColor
+            Else
+                Item.ForeColor = ProgramList.ForeColor
+            End If
+        Next
+        If ProgramList.SelectedItems.Count > 0 Then
+            ProgramList.ListViewItemSorter = New SelectedIndexComparer
+        Else
+            ProgramList.ListViewItemSorter = Sorter
+            ProgramList.Sort()
+        End If
+    End Sub
+
+    Private Sub mnuOptions_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuOptions.Click
+        Dim ListedKey As String = strReg_UserAssistIds
+        My.Forms.frmOptions.PG.SelectedObject = AppState.Settings
+        My.Forms.frmOptions.ShowDialog(Me)
+        If strReg_UserAssistIds <> ListedKey Then ListPrograms()
+    End Sub
+
+    Private Sub mnuAbout_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAbout.Click
+        My.Forms.frmAbout.ShowDialog(Me)
     End Sub
 
 End Class
