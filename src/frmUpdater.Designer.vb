@@ -155,7 +155,7 @@ Partial Class frmUpdater
         'lblNewVersion
         '
         Me.lblNewVersion.AutoSize = True
-        Me.lblNewVersion.Location = New System.Drawing.Point(77, 20)
+        Me.lblNewVersion.Location = New System.Drawing.Point(77, 6)
         Me.lblNewVersion.Name = "lblNewVersion"
         Me.lblNewVersion.Size = New System.Drawing.Size(40, 13)
         Me.lblNewVersion.TabIndex = 4
@@ -173,7 +173,7 @@ Partial Class frmUpdater
         'lblThisVersion
         '
         Me.lblThisVersion.AutoSize = True
-        Me.lblThisVersion.Location = New System.Drawing.Point(77, 6)
+        Me.lblThisVersion.Location = New System.Drawing.Point(77, 20)
         Me.lblThisVersion.Name = "lblThisVersion"
         Me.lblThisVersion.Size = New System.Drawing.Size(40, 13)
         Me.lblThisVersion.TabIndex = 3
