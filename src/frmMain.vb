@@ -74,6 +74,10 @@ Public Class frmMain
         If strReg_UserAssistIds <> ListedKey Then ListPrograms()
     End Sub
 
+    Private Sub mnuCheckForUpdate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuCheckForUpdate.Click
+        My.Forms.frmUpdater.CheckUpdates(True)
+    End Sub
+
     Private Sub mnuAbout_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuAbout.Click
         My.Forms.frmAbout.ShowDialog(Me)
     End Sub

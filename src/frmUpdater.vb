@@ -2,7 +2,7 @@ Imports System.ComponentModel
 Imports System.IO
 Imports System.Net
 Public Class frmUpdater
-    Private Shared sAutoFeedUrls As String() = New String() {"https://updates.example/"}
+    Private Shared sAutoFeedUrls As String() = New String() {GetSettings().UpdateFeedUrl}
     Friend _updateMenuItem As ToolStripMenuItem = My.Forms.frmMain.mnuCheckForUpdate
     Public Shared strContactEmail As String = String.Empty
     Private Shared nFileSize As UInteger = 0

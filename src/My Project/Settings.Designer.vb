@@ -11,6 +11,14 @@ Namespace My
             End Get
         End Property
 
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://updates.example/")> _
+        Public ReadOnly Property UpdateFeedUrl() As String
+            Get
+                Return CType(Me("UpdateFeedUrl"), String)
+            End Get
+        End Property
+
     End Class
 
 End Namespace
