@@ -17,10 +17,10 @@ Public Class ProgramListTests
         Return TestRoot & "\" & key
     End Function
 
-    Private Function Record(ByVal length As Integer, ByVal count As Integer) As Byte()
+    Private Function Record(ByVal length As Integer, ByVal count As Integer, Optional ByVal days As Integer = 0) As Byte()
         Dim Data(length - 1) As Byte
         BitConverter.GetBytes(count).CopyTo(Data, 4)
-        BitConverter.GetBytes(LastRun.ToFileTime()).CopyTo(Data, If(length = 72, 60, 8))
+        BitConverter.GetBytes(LastRun.AddDays(days).ToFileTime()).CopyTo(Data, If(length = 72, 60, 8))
         Return Data
     End Function
 
@@ -36,8 +36,8 @@ Public Class ProgramListTests
 
     ''' <summary>Shows the list of five entries sorted by name, as a click on Program sorts it.</summary>
     Private Function ShowFruits() As frmMain
-        Dim Main As frmMain = ShowList(WriteEntries("UserAssist", "Eagle.exe", Record(72, 25), "Cherry.exe", Record(72, 10),
-            "Apple.exe", Record(72, 9), "Damson.exe", Record(72, 2), "Berry.exe", Record(72, 100)))
+        Dim Main As frmMain = ShowList(WriteEntries("UserAssist", "Eagle.exe", Record(72, 25, 250), "Cherry.exe", Record(72, 10, -100),
+            "Apple.exe", Record(72, 9, 300), "Damson.exe", Record(72, 2), "Berry.exe", Record(72, 100, 200)))
         ClickHeader(0)
         Return Main
     End Function
@@ -100,13 +100,15 @@ Public Class ProgramListTests
     End Sub
 
     <Fact>
-    Public Sub HeaderClickSortsNumbersAsNumbersAndReverses()
+    Public Sub HeaderClickSortsNumbersAndDatesAsSuchAndReverses()
         ShowFruits()
 
         ClickHeader(1)
         Assert.Equal({"2", "9", "10", "25", "100"}, Column(1))
         ClickHeader(1)
         Assert.Equal({"100", "25", "10", "9", "2"}, Column(1))
+        ClickHeader(2)
+        Assert.Equal({"Cherry.exe", "Damson.exe", "Berry.exe", "Eagle.exe", "Apple.exe"}, Column(0))
     End Sub
 
     <Fact>
