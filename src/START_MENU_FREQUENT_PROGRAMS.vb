@@ -56,9 +56,9 @@ Friend NotInheritable Class SelectedIndexComparer
             ' it; below it they sort first. Pairs on opposite sides fall through and return 0.
             If lvi1.Index < MousePointer And lvi2.Index < MousePointer Then
                 If lvi1.ForeColor = AppState.Settings.MatchingItemsColor And lvi2.ForeColor <> AppState.Settings.MatchingItemsColor Then Return 1
-                If lvi1.ForeColor <> AppState.Settings.MatchingItemsColor Then Return -1
+                If lvi1.ForeColor <> AppState.Settings.MatchingItemsColor And lvi2.ForeColor = AppState.Settings.MatchingItemsColor Then Return -1
             ElseIf lvi1.Index > MousePointer And lvi2.Index > MousePointer Then
-                If lvi1.ForeColor = AppState.Settings.MatchingItemsColor Then Return -1
+                If lvi1.ForeColor = AppState.Settings.MatchingItemsColor And lvi2.ForeColor <> AppState.Settings.MatchingItemsColor Then Return -1
                 If lvi1.ForeColor <> AppState.Settings.MatchingItemsColor And lvi2.ForeColor = AppState.Settings.MatchingItemsColor Then Return 1
             End If
 

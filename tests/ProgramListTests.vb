@@ -122,13 +122,16 @@ Public Class ProgramListTests
         Assert.Empty(Marked())
     End Sub
 
-    <Fact>
-    Public Sub FindGathersMatchingEntriesAroundTheSelection()
+    <Theory>
+    <InlineData(2, "le", "Berry.exe Apple.exe Cherry.exe Eagle.exe Damson.exe")>
+    <InlineData(4, "pp", "Berry.exe Cherry.exe Damson.exe Apple.exe Eagle.exe")>
+    <InlineData(0, "er", "Apple.exe Berry.exe Cherry.exe Damson.exe Eagle.exe")>
+    Public Sub FindGathersMatchingEntriesAroundTheSelection(ByVal selected As Integer, ByVal find As String, ByVal expected As String)
         Dim Main As frmMain = ShowFruits()
-        Main.ProgramList.Items(2).Selected = True
+        Main.ProgramList.Items(selected).Selected = True
 
-        Main.txtFind.Text = "le"
-        Assert.Equal({"Berry.exe", "Apple.exe", "Cherry.exe", "Eagle.exe", "Damson.exe"}, Column(0))
+        Main.txtFind.Text = find
+        Assert.Equal(expected, String.Join(" ", Column(0)))
     End Sub
 
     <Fact>
