@@ -89,6 +89,7 @@ Public Class ProgramListTests
     <Fact>
     Public Sub Rot13MovesLettersThirteenPlacesAndKeepsTheRest()
         Assert.Equal("HRZR_EHACNGU:P:\Jvaqbjf\abgrcnq.rkr", New Rot13Transform().Rot13("UEME_RUNPATH:C:\Windows\notepad.exe"))
+        Assert.Equal("P:\Программы\Ncc.rkr", New Rot13Transform().Rot13("C:\Программы\App.exe"))
     End Sub
 
     <Fact>
