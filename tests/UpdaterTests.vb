@@ -35,6 +35,7 @@ Public Class UpdaterTests
             Assert.Equal(True, Check(Updater, FeedUrl, "1.1.0.0").Result)
             Updater.Show()
             Assert.Equal("1.1.0.0", Updater.lblNewVersion.Text)
+            Assert.Equal(Updater.Label1.Top, Updater.lblNewVersion.Top)
             Assert.Equal("Sorts faster.", Updater.txtInfo.Text.Trim())
 
             Assert.Null(Check(Updater, FeedUrl, "1.0.0.0").Result)
