@@ -195,7 +195,8 @@ Public Class frmUpdater
                     Exit For
                 End If
             Catch ec As Exception
-                'fail silently
+                'fail silently, but tell the user of a check they started
+                If bUserAction Then e.Result = ec
                 Exit Try
             End Try
 NotTitle:
@@ -205,7 +206,9 @@ NotTitle:
 
     Private Sub bwUpdater_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bwUpdater.RunWorkerCompleted
         Try
-            If e.Result Then
+            If TypeOf e.Result Is Exception Then
+                MsgBox("Unable to check for updates." & vbNewLine & e.Result.Message, MsgBoxStyle.Critical, "Update Error")
+            ElseIf e.Result Then
                 'show updates
                 Beep()
                 If sUpdateInfo.Trim = String.Empty Then
