@@ -30,14 +30,14 @@ End Module
 Friend NotInheritable Class SelectedIndexComparer
     Implements IComparer
 
-    Dim MousePointer As Integer
+    Dim SelectedIndex As Integer
 
     ''' <summary>
     ''' Needs a selected item when the comparer is created; with none, SelectedItems(0) throws
     ''' before any sorting starts.
     ''' </summary>
     Public Sub New()
-        MousePointer = My.Forms.frmMain.ProgramList.SelectedItems(0).Index
+        SelectedIndex = My.Forms.frmMain.ProgramList.SelectedItems(0).Index
     End Sub
 
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
@@ -51,13 +51,13 @@ Friend NotInheritable Class SelectedIndexComparer
 
             ' Exit Function returns 0 here, so the selected entry compares equal to everything and
             ' stays where it is.
-            If lvi1.Index = MousePointer Then Exit Function
+            If lvi1.Index = SelectedIndex Then Exit Function
             ' Above the selection, matching entries sort after the rest, so they gather just above
             ' it; below it they sort first. Pairs on opposite sides fall through and return 0.
-            If lvi1.Index < MousePointer And lvi2.Index < MousePointer Then
+            If lvi1.Index < SelectedIndex And lvi2.Index < SelectedIndex Then
                 If lvi1.ForeColor = AppState.Settings.MatchingItemsColor And lvi2.ForeColor <> AppState.Settings.MatchingItemsColor Then Return 1
                 If lvi1.ForeColor <> AppState.Settings.MatchingItemsColor And lvi2.ForeColor = AppState.Settings.MatchingItemsColor Then Return -1
-            ElseIf lvi1.Index > MousePointer And lvi2.Index > MousePointer Then
+            ElseIf lvi1.Index > SelectedIndex And lvi2.Index > SelectedIndex Then
                 If lvi1.ForeColor = AppState.Settings.MatchingItemsColor And lvi2.ForeColor <> AppState.Settings.MatchingItemsColor Then Return -1
                 If lvi1.ForeColor <> AppState.Settings.MatchingItemsColor And lvi2.ForeColor = AppState.Settings.MatchingItemsColor Then Return 1
             End If
