@@ -2,35 +2,35 @@ Imports System.Windows.Forms
 
 Public Class frmOptions
 
-    Private Size_ As Size
-    Private MaxScreen_ As Boolean
+    Private FormerSize As Size
+    Private WasCentered As Boolean
 
     Private Sub frmOptions_ResizeBegin(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeBegin
-        Size_ = Me.Size
+        FormerSize = Me.Size
 
-        MaxScreen_ = False
+        WasCentered = False
         ' True when the form lies within 50 px of the working-area centre, with the vertical
         ' centre shifted 27 px down. Example: width 1920, form 354 wide, centre Left is 783, so
         ' Left 733 to 833 qualifies.
         If (Me.Left >= (My.Computer.Screen.WorkingArea.Width - Me.Width) * 0.5 - 50) And _
             (Me.Left <= (My.Computer.Screen.WorkingArea.Width - Me.Width) * 0.5 + 50) And _
             (Me.Top >= (My.Computer.Screen.WorkingArea.Height - Me.Height) * 0.5 - 50 + 27) And _
-            (Me.Top <= (My.Computer.Screen.WorkingArea.Height - Me.Height) * 0.5 + 50 + 27) Then MaxScreen_ = True
+            (Me.Top <= (My.Computer.Screen.WorkingArea.Height - Me.Height) * 0.5 + 50 + 27) Then WasCentered = True
     End Sub
 
     Private Sub frmOptions_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         ' ResizeEnd also follows a plain move, so only a real size change re-centres the form.
-        If (Size_ <> Me.Size) Then
-            If (MaxScreen_) Then Me.CenterToScreen()
+        If (FormerSize <> Me.Size) Then
+            If (WasCentered) Then Me.CenterToScreen()
         End If
-        CheckPostion()
+        CheckPosition()
     End Sub
 
     ''' <summary>
     ''' Right and bottom clamps run first, so a form larger than the working area stays aligned to
     ''' its top-left.
     ''' </summary>
-    Private Sub CheckPostion()
+    Private Sub CheckPosition()
         ' Check position
         If (Me.Left + Me.Width) > My.Computer.Screen.WorkingArea.Right Then Me.Left = My.Computer.Screen.WorkingArea.Right - Me.Width
         If (Me.Top + Me.Height) > My.Computer.Screen.WorkingArea.Bottom Then Me.Top = My.Computer.Screen.WorkingArea.Bottom - Me.Height

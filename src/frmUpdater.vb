@@ -10,7 +10,7 @@ Public Class frmUpdater
     Private Shared bUpdatesExist As Boolean
     Private Shared bUserAction As Boolean
     Dim formerSize As Size
-    Dim resizingMode As Boolean
+    Dim wasCentered As Boolean
     Public Sub CheckUpdates(Optional ByVal bUserAction As Boolean = False)
         frmUpdater.bUserAction = bUserAction
         'kick off check
@@ -28,14 +28,14 @@ Public Class frmUpdater
     End Sub
     Private Sub frmUpdater_ResizeBegin(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeBegin
         formerSize = Me.Size
-        resizingMode = False
+        wasCentered = False
         If Me.Left >= (My.Computer.Screen.WorkingArea.Width - Me.Width) * 0.5 - 50 And Me.Left <= (My.Computer.Screen.WorkingArea.Width - Me.Width) * 0.5 + 50 And Me.Top >= (My.Computer.Screen.WorkingArea.Height - Me.Height) * 0.5 - 23 And Me.Top <= (My.Computer.Screen.WorkingArea.Height - Me.Height) * 0.5 + 33 Then
-            resizingMode = True
+            wasCentered = True
         End If
     End Sub
     Private Sub frmUpdater_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.ResizeEnd
         If formerSize <> Me.Size Then
-            If resizingMode Then
+            If wasCentered Then
                 If Me.Left <> 0 And Me.Left <> Screen.PrimaryScreen.WorkingArea.Width - Me.Width Then
                     Me.CenterToScreen()
                 End If
