@@ -177,8 +177,7 @@ Public NotInheritable Class Rot13Transform
         Dim result As String = String.Empty
 
         For i As Integer = 0 To enc.Length - 1
-            Dim chr As Char = Convert.ToChar(enc.Substring(i, 1))
-            Dim intCharacter As Integer = AscW(chr)
+            Dim intCharacter As Integer = AscW(enc(i))
 
             Select Case intCharacter
                 ' Letters a-m and A-M move forward 13 and n-z and N-Z move back, so 97 ("a")

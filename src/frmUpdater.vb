@@ -93,7 +93,7 @@ Public Class frmUpdater
             Dim fileError As Boolean = False
             Try
                 'connect to file
-                sFeedUrl = sFeedUrl & My.Application.Info.Title.Replace("MP3 Player Control", "Audio.Switch") & "." & "txt"
+                sFeedUrl = sFeedUrl & My.Application.Info.Title.Replace("MP3 Player Control", "Audio.Switch") & ".txt"
                 Dim infoRequest As WebRequest = WebRequest.Create(sFeedUrl)
                 Dim infoResponse As WebResponse = infoRequest.GetResponse
                 Dim infoStream As Stream = infoResponse.GetResponseStream
@@ -233,7 +233,7 @@ NotTitle:
                             'check size
                             If oFile.Length <> nFileSize Then
                                 'delete this file
-                                MsgBox("Abort! File size mismatch. Expected " & nFileSize & ", received " & New FileInfo(dlgSave.FileName).Length & ".", MsgBoxStyle.Exclamation)
+                                MsgBox("Abort! File size mismatch. Expected " & nFileSize & ", received " & oFile.Length & ".", MsgBoxStyle.Exclamation)
                                 Try
                                     If File.Exists(Me.dlgSave.FileName) Then
                                         'delete
