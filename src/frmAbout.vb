@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 Partial Public NotInheritable Class frmAbout
 
     Private Sub frmAbout_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -1,5 +1,3 @@
-Imports System.Windows.Forms
-
 Public Class frmOptions
 
     Private FormerSize As Size
@@ -58,8 +56,8 @@ Public Class frmOptions
                         item.ForeColor = NewColor
                     End If
                 Next
-            Case "UserAssist reg key" _
-                : My.Forms.frmMain.strReg_UserAssistIds = e.ChangedItem.Value
+            Case "UserAssist reg key"
+                My.Forms.frmMain.strReg_UserAssistIds = e.ChangedItem.Value
         End Select
 
         Me.Cursor = Windows.Forms.Cursors.Default
